@@ -17,14 +17,14 @@ Public Class ClassMoon
     ' Return approximate number of days since last new moon
     ' When result is negative, returns approx. days until next new moon
     Public Shared Function MoonPhase(dateUtc As DateTime) As Double
-        Dim delta As Double, DaysSinceKnownNewMoon As Double, Phases As Double
+        Dim delta As Double, DaysSinceReferenceDate As Double, Phases As Double
 
         ' Number of days since the reference date
-        DaysSinceKnownNewMoon = dateUtc.Subtract(#1/1/1600#).TotalDays
+        DaysSinceReferenceDate = dateUtc.Subtract(#1/1/1600#).TotalDays
 
         ' Convert to number of "moon phases"
         ' The new moon cycle repeats every ~29.5 days
-        Phases = DaysSinceKnownNewMoon * 0.03386319 - 12.5
+        Phases = DaysSinceReferenceDate * 0.03386319 - 12.5
 
         ' Days since new moon
         delta = Math.IEEERemainder(Phases, 1) * 29.53059
